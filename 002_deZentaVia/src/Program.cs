@@ -2,7 +2,7 @@ using System;
 using System.Collections;
 using System.Diagnostics;
 
-using de.ZentaVia.Timer;
+using Timer = de.ZentaVia.Timer;
 
 namespace de.ZentaVia
 {
