@@ -26,6 +26,7 @@ namespace de.ZentaVia
 			// Counters must be created before any Loewe is constructed, as its constructor opens
 			// them.
 			NewCounter();
+			einfacherZeitvergleich();
 
 
 			Timer Hz = new Timer();
