@@ -13,12 +13,13 @@ namespace de.ZentaVia
         {
             PerformanceCounter pClionen = new PerformanceCounter("iX", "Loewen pro Sekunde", "Speicherfresser1", false);
             pClionen.Increment();
+            pClionen.Dispose();
 
           
-            // Reusing the variable drops the first counter without disposing it; every Loewe
-            // construction opens two fresh counters.
+            // Every Loewe construction opens two fresh counters and disposes each after use.
             pClionen = new PerformanceCounter("iX", "Loewen", "Speicherfresser1", false);
             pClionen.Increment();
+            pClionen.Dispose();
         }
     }
 

@@ -19,9 +19,11 @@ namespace de.ZentaVia
 			// "Speicherfresser1"; the category must already exist.
 			PerformanceCounter pc = new PerformanceCounter("iX", "Loewen pro Sekunde", "Speicherfresser1", false);
 			pc.Increment();
+			pc.Dispose();
 			// Feeds both the per-second rate and the running total.
 			pc = new PerformanceCounter("iX", "Loewen", "Speicherfresser1", false);
 			pc.Increment();
+			pc.Dispose();
 		}
 	}
 
