@@ -45,19 +45,19 @@ namespace de.ZentaVia
 
         private static void NewCounter()
         {
-            CounterCreationData CCDKalorien = new CounterCreationData();
-            CCDKalorien.CounterName = "Loewen pro Sekunde";
-            CCDKalorien.CounterHelp = "Angelegt von XY";
-            CCDKalorien.CounterType = PerformanceCounterType.RateOfCountsPerSecond32;
+            CounterCreationData CCDLoewenProSekunde = new CounterCreationData();
+            CCDLoewenProSekunde.CounterName = "Loewen pro Sekunde";
+            CCDLoewenProSekunde.CounterHelp = "Angelegt von XY";
+            CCDLoewenProSekunde.CounterType = PerformanceCounterType.RateOfCountsPerSecond32;
 
-            CounterCreationData CCDBeute = new CounterCreationData();
-            CCDBeute.CounterName="Loewen";
-            CCDBeute.CounterHelp = "Angelegt von XY";
-            CCDBeute.CounterType = PerformanceCounterType.NumberOfItems64;
+            CounterCreationData CCDLoewen = new CounterCreationData();
+            CCDLoewen.CounterName="Loewen";
+            CCDLoewen.CounterHelp = "Angelegt von XY";
+            CCDLoewen.CounterType = PerformanceCounterType.NumberOfItems64;
 
             CounterCreationDataCollection CCDCollection = new CounterCreationDataCollection();
-            CCDCollection.Add(CCDKalorien);
-            CCDCollection.Add(CCDBeute);
+            CCDCollection.Add(CCDLoewenProSekunde);
+            CCDCollection.Add(CCDLoewen);
 
             PerformanceCounterCategory PCCKalorien = new PerformanceCounterCategory("iX");
             

@@ -29,22 +29,22 @@ namespace de.ZentaVia
 			einfacherZeitvergleich();
 
 
-			Timer Hz = new Timer();
+			Timer timer = new Timer();
 			ArrayList liste = new ArrayList();
 			Console.WriteLine("Start!");
 			// 10000 rounds of two objects with 10000 records each, timed separately by label.
 			for (int i = 0; i < 10000; i++)
 			{
-				Hz.Start("Loewe");
+				timer.Start("Loewe");
 				HungrigerLoewe L = new HungrigerLoewe();
-				Hz.Stopp();
-				Hz.Start("Hai");
+				timer.Stopp();
+				timer.Start("Hai");
 				GefraessigerHai H = new GefraessigerHai();
-				Hz.Stopp();
+				timer.Stopp();
 
 			}
 
-			Hz.Results();
+			timer.Results();
 
 			Console.WriteLine("Fertig!");
 		}
