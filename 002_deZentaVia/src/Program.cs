@@ -59,7 +59,6 @@ namespace de.ZentaVia
             CCDCollection.Add(CCDLoewenProSekunde);
             CCDCollection.Add(CCDLoewen);
 
-            PerformanceCounterCategory PCCKalorien = new PerformanceCounterCategory("iX");
             
 
 
@@ -72,7 +71,7 @@ namespace de.ZentaVia
             }
 
             // Creating or deleting a category normally needs administrator rights.
-            PCCKalorien = PerformanceCounterCategory.Create("iX", "Demo", CCDCollection);
+            PerformanceCounterCategory.Create("iX", "Demo", CCDCollection);
             Console.WriteLine("Leistungsindikatorkategorie iX angelegt!");
 
             PerformanceCounter pClionen = new PerformanceCounter("iX", "Loewen", "Speicherfresser1",false);

@@ -65,7 +65,6 @@ namespace de.ZentaVia
 			CounterCreationDataCollection counterCollection = new CounterCreationDataCollection();
 			counterCollection.Add(ccd);
 			counterCollection.Add(ccd2);
-			PerformanceCounterCategory categoryObject = new PerformanceCounterCategory("iX");
 			// Deleting first lets Create run again on each start, since the category name must be
 			// free.
 			if (PerformanceCounterCategory.Exists("iX"))
@@ -75,7 +74,7 @@ namespace de.ZentaVia
 			}
 			// Both counters are created together in one call; changing counters means recreating
 			// the whole category.
-			categoryObject = PerformanceCounterCategory.Create("iX", "Demo", counterCollection);
+			PerformanceCounterCategory.Create("iX", "Demo", counterCollection);
 			Console.WriteLine("Leistungsindikatorkategorie iX angelegt!");
 
 			PerformanceCounter pc = new PerformanceCounter("iX", "Loewen", "Speicherfresser1", false);
