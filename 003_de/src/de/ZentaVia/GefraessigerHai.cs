@@ -10,7 +10,7 @@ namespace de.ZentaVia
 			// Allocates 10000 records per instance, each with its own array slot.
 			GefresseneFische = new Beute[ANZAHL];
 			for (int i = 0; i < ANZAHL; i++)
-				GefresseneFische[i] = new Beute("abcdefgijklmnopqrstuvwxyz", 1000); ;
+				GefresseneFische[i] = new Beute("abcdefgijklmnopqrstuvwxyz", 1000);
 		}
 	}
 }

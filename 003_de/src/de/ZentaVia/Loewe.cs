@@ -40,7 +40,7 @@ namespace de.ZentaVia
 			// 10000 records are built.
 			GefresseneTiere = new Beute[ANZAHL];
 			for (int i = 0; i < ANZAHL; i++)
-				GefresseneTiere[i] = new Beute("abcdefgijklmnopqrstuvwxyz", 1000); ;
+				GefresseneTiere[i] = new Beute("abcdefgijklmnopqrstuvwxyz", 1000);
 		}
 	}
 }
